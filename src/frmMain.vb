@@ -10,6 +10,8 @@ Friend Class frmMain
     Private Const SPIF_SENDWININICHANGE As Int32 = &H2
 
     Private optBackground(3) As RadioButton
+    Private clickvar As Boolean
+    Private ShuffleCounter As Short
 
     ''' <summary>
     ''' Fits picTemp's image inside the primary screen, keeping its aspect ratio, and centres it on
@@ -154,7 +156,7 @@ Friend Class frmMain
 
         Try
 
-            If Strings.Right(folder, 1) <> "\" Then folder = folder & "\"
+            If Strings.Right(folder, 1) <> IO.Path.DirectorySeparatorChar Then folder = folder & IO.Path.DirectorySeparatorChar
             fname = Dir(folder, Microsoft.VisualBasic.FileAttribute.Normal)
             ' Dir keeps a single enumeration for the whole process, and Dir() continues the one
             ' started above. Recursion must wait until this loop ends, because a call to Dir with
