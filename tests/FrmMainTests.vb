@@ -64,6 +64,13 @@ Public Class FrmMainTests
         Return New Bitmap(New IO.MemoryStream(IO.File.ReadAllBytes(Wallpaper)))
     End Function
 
+    ''' <summary>The pictures differ in size, so a wallpaper of the selected one's size was written from it.</summary>
+    Private Sub AssertWallpaperIsTheSelectedPicture()
+        Using selected = Image.FromFile(CStr(Form.lstFile.SelectedItem)), written = ReadWallpaper()
+            Assert.Equal(selected.Size, written.Size)
+        End Using
+    End Sub
+
     Private Function Listed() As String()
         Return Form.lstFile.Items.Cast(Of String).Select(Function(path) path.Substring(Folder.Length + 1)).OrderBy(Function(name) name).ToArray()
     End Function
@@ -101,9 +108,7 @@ Public Class FrmMainTests
         Start()
 
         Assert.Equal({"a.png", "b.jpg", IO.Path.Combine("sub", "c.bmp")}, Listed())
-        Using selected = Image.FromFile(CStr(Form.lstFile.SelectedItem)), written = ReadWallpaper()
-            Assert.Equal(selected.Size, written.Size)
-        End Using
+        AssertWallpaperIsTheSelectedPicture()
     End Sub
 
     <Fact>
@@ -210,9 +215,7 @@ Public Class FrmMainTests
 
         Form.cmdTest.PerformClick()
 
-        Using selected = Image.FromFile(CStr(Form.lstFile.SelectedItem)), written = ReadWallpaper()
-            Assert.Equal(selected.Size, written.Size)
-        End Using
+        AssertWallpaperIsTheSelectedPicture()
     End Sub
 
     <Fact>
