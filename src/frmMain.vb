@@ -64,9 +64,10 @@ Friend Class frmMain
         NewImage.DrawImage(picTemp.Image, NewLeft, NewTop, NewWidth, NewHeight)
 
         'Reload the picture in the picbox and set the new size
-        NewImage.Save()
+        NewImage.Dispose()
         ' picTemp now holds the screen-sized bitmap, so the preview and the saved wallpaper both
         ' use the scaled image.
+        picTemp.Image.Dispose()
         picTemp.Image = picSwap.Image
 
         picSwap.Image = Nothing
@@ -104,7 +105,9 @@ Friend Class frmMain
                 fnam = CStr(lstFile.SelectedItem)
                 deskp = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\wallpaper.bmp"
 
+                Dim oldImage As Image = picTemp.Image
                 picTemp.Image = Image.FromFile(fnam)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
 
 
                 If optBackground(3).Checked Then
@@ -113,9 +116,9 @@ Friend Class frmMain
 
                 ' One scroll unit moves the preview 100 pixels. With LargeChange 1, the
                 ' LargeChange term adds nothing. For example, a height of 1120 gives
-                ' (1120-120)/100 = 10 units.
-                vsbPic.Maximum = ((picTemp.Height - 120) / 100) + vsbPic.LargeChange - 1
-                hsbPic.Maximum = ((picTemp.Width - 201) / 100) + hsbPic.LargeChange - 1
+                ' (1120-120)/100 = 10 units. A picture that fits the preview has none.
+                vsbPic.Maximum = Math.Max(CInt((picTemp.Height - 120) / 100), 0) + vsbPic.LargeChange - 1
+                hsbPic.Maximum = Math.Max(CInt((picTemp.Width - 201) / 100), 0) + hsbPic.LargeChange - 1
 
                 ' The wallpaper is always written as a BMP in the user's application data folder,
                 ' whatever the source format. Each new picture overwrites it.
@@ -191,15 +194,19 @@ Friend Class frmMain
 
         Dim SubFolderName As String
 
-        ' lstFolders is one work list shared by every level of recursion, so the deepest call
-        ' drains every pending folder, including siblings queued by outer calls. Each folder is
-        ' still read exactly once, and outer loops then find the list empty.
+        ' lstFolders is one work list shared by every level of recursion. Only the outermost call
+        ' drains it, so nested calls just queue their subfolders and the recursion stays one level
+        ' deep however many folders there are. Each folder is read exactly once.
+        Static draining As Boolean
+        If draining Then Exit Sub
+        draining = True
         Do While lstFolders.Items.Count > 0
             SubFolderName = lstFolders.Items.Item(0).ToString
             lstFolders.Items.Remove(SubFolderName)
 
             readSubfolders(SubFolderName)
         Loop
+        draining = False
 
     End Sub
 
@@ -292,7 +299,7 @@ Friend Class frmMain
         Dim filename As String
         Dim i As Integer
 
-        tmpstr = CStr(lstFile.SelectedValue)
+        tmpstr = IO.Path.GetFileName(CStr(lstFile.SelectedItem))
         length = Len(tmpstr)
 
         ' Walks back from the end to the last ".", leaving length at the dot's position. For
@@ -306,7 +313,7 @@ Friend Class frmMain
         Loop
         dirstr = txtPixDir.Text
 
-        If Strings.Right(dirstr, 1) <> "\" Then dirstr = dirstr & "\"
+        If Strings.Right(dirstr, 1) <> IO.Path.DirectorySeparatorChar Then dirstr = dirstr & IO.Path.DirectorySeparatorChar
         tmpstr = dirstr & Strings.Left(tmpstr, length - 1) & "deco"
 
         ' Numbers the copy from 0 upward, for example "deco0.bmp", until a name that does not yet
@@ -316,7 +323,7 @@ Friend Class frmMain
             i = i + 1
         Loop Until Dir(filename, Microsoft.VisualBasic.FileAttribute.Normal) = ""
 
-        picTemp.Image.Save(filename)
+        picTemp.Image.Save(filename, Imaging.ImageFormat.Bmp)
 
     End Sub
 
@@ -340,6 +347,7 @@ Friend Class frmMain
         If System.Diagnostics.Process.GetProcessesByName(strName).Length > 1 Then
             MsgBox("DeskDeco is already open. Please open program from system tray", MsgBoxStyle.Exclamation, "Previous instance detected!")
             Application.Exit()
+            Exit Sub
         End If
 
         clickvar = True
@@ -408,8 +416,9 @@ Friend Class frmMain
             ' stretching does not distort it.
             If x > 2 Then x = 2 ' for resize option, not available
 
-            SetRegistryKey("TileWallpaper", Str(x))
-            SetRegistryKey("WallpaperStyle", Str(x))
+            ' Centre is 0 and 0, Tile sets TileWallpaper to 1, and Stretch sets WallpaperStyle to 2.
+            SetRegistryKey("TileWallpaper", Str(If(x = 1, 1, 0)))
+            SetRegistryKey("WallpaperStyle", Str(If(x = 2, 2, 0)))
 
         End If
 
@@ -420,6 +429,7 @@ Friend Class frmMain
         Key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
         'Sets the values to the subkey
         Key.SetValue(keyName, Value)
+        Key.Close()
     End Sub
 
     Private Sub tmrCont_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrCont.Tick
@@ -450,8 +460,9 @@ Friend Class frmMain
 
         NewImage = Graphics.FromImage(picSwap.Image)
         NewImage.DrawImage(picTemp.Image, 0, 0, horzscale, vertscale)
-        NewImage.FillRectangle(Brushes.Beige, 0, 0, horzscale, vertscale)
-        NewImage.Save()
+        NewImage.FillRectangle(New SolidBrush(Color.FromArgb(128, ColorTranslator.FromOle(tempcolor))), 0, 0, horzscale, vertscale)
+        NewImage.Dispose()
+        picTemp.Image.Dispose()
         picTemp.Image = picSwap.Image
 
         picSwap.Image = Nothing

@@ -8,12 +8,16 @@ Public Class FrmMainTests
 
     Private ReadOnly Title As String = New ApplicationServices.AssemblyInfo(GetType(DeskDeco.frmMain).Assembly).Title
     Private ReadOnly SavedSettings As String(,) = GetAllSettings(Title, "Settings")
-    Private ReadOnly Desktop As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
     Private ReadOnly SavedStyle As Object() = {Desktop.GetValue("TileWallpaper"), Desktop.GetValue("WallpaperStyle")}
     Private ReadOnly Wallpaper As String = My.Computer.FileSystem.SpecialDirectories.CurrentUserApplicationData & "\wallpaper.bmp"
     Private ReadOnly SavedWallpaper As Byte() = If(IO.File.Exists(Wallpaper), IO.File.ReadAllBytes(Wallpaper), Nothing)
     Private ReadOnly Folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
     Private Form As DeskDeco.frmMain
+
+    ''' <summary>Opened for each use: under Mono, the program closing its own handle to the key ends every other.</summary>
+    Private Shared Function Desktop() As Microsoft.Win32.RegistryKey
+        Return Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Control Panel\Desktop", True)
+    End Function
 
     ''' <summary>Writes a red picture of the given size; the size tells the pictures apart.</summary>
     Private Function MakePicture(ByVal name As String, ByVal width As Integer, Optional ByVal height As Integer = 200) As String
@@ -119,7 +123,9 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
-    Public Sub SecondStartSaysPreviousInstanceAndEnds()
+    Public Sub SecondStartSaysPreviousInstanceAndEndsWithoutSettingAPicture()
+        MakePicture("a.png", 300)
+        IO.File.Delete(Wallpaper)
         Dim running As String = IO.Path.Combine(Folder, IO.Path.GetFileNameWithoutExtension(Process.GetCurrentProcess.MainModule.ModuleName))
         IO.File.Copy("/bin/sleep", running)
         Using other As Process = Process.Start(running, "60")
@@ -127,6 +133,7 @@ Public Class FrmMainTests
                 ' Under Mono, Show throws once Application.Exit has disposed the form during Load.
                 Assert.True(Answering("Previous instance detected!", Sub() Record.Exception(Sub() Start())))
                 Assert.True(Form.IsDisposed)
+                Assert.False(IO.File.Exists(Wallpaper))
             Finally
                 other.Kill()
                 Application.DoEvents()
@@ -171,6 +178,15 @@ Public Class FrmMainTests
 
         Form.chkIncludeSubfolders.Checked = False
         Assert.Equal({"a.png"}, Listed())
+
+        ' Many folders on a small stack: the folders are read one level deep, not one call each.
+        For i As Integer = 1 To 2000
+            IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "many", CStr(i)))
+        Next
+        Dim reader As New Threading.Thread(Sub() Form.chkIncludeSubfolders.Checked = True, 256 * 1024)
+        reader.Start()
+        reader.Join()
+        Assert.Equal(4, Listed().Length)
     End Sub
 
     <Fact>
@@ -187,9 +203,12 @@ Public Class FrmMainTests
 
     <Fact>
     Public Sub SelectingAnEntrySetsItAndCentresThePreview()
-        MakePicture("small.png", 300)
+        MakePicture("small.png", 64, 64)
         MakePicture("big.png", 1001, 620)
-        Start()
+        ' Resize at start, so whichever picture comes first is screen-sized; then Centre.
+        Start(displayMode:="3")
+        Form._optBackground_0.Checked = True
+        Dim shown As Image = Form.picTemp.Image
 
         SelectPicture("big.png")
 
@@ -197,6 +216,12 @@ Public Class FrmMainTests
             Assert.Equal(New Size(1001, 620), written.Size)
         End Using
         Assert.Equal(New Point(-400, -200), Form.picTemp.Location)
+        ' The picture shown before is released.
+        Assert.Throws(Of ArgumentException)(Function() shown.Width)
+
+        ' A picture smaller than the preview has nothing to scroll.
+        Assert.False(Answering("Error!", Sub() SelectPicture("small.png")))
+        Assert.Equal(Point.Empty, Form.picTemp.Location)
     End Sub
 
     <Fact>
@@ -224,10 +249,10 @@ Public Class FrmMainTests
         Start()
 
         Form._optBackground_1.Checked = True
-        Assert.Equal({1, 1}, {Val(Desktop.GetValue("TileWallpaper")), Val(Desktop.GetValue("WallpaperStyle"))})
+        Assert.Equal({1, 0}, {Val(Desktop.GetValue("TileWallpaper")), Val(Desktop.GetValue("WallpaperStyle"))})
 
         Form._optBackground_3.Checked = True
-        Assert.Equal({2, 2}, {Val(Desktop.GetValue("TileWallpaper")), Val(Desktop.GetValue("WallpaperStyle"))})
+        Assert.Equal({0, 2}, {Val(Desktop.GetValue("TileWallpaper")), Val(Desktop.GetValue("WallpaperStyle"))})
     End Sub
 
     <Fact>
