@@ -380,6 +380,8 @@ Friend Class frmMain
     End Sub
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
+        ' The tray icon is hidden first, so that it leaves the tray before the program ends.
+        trayIcon.Visible = False
         Application.Exit()
     End Sub
 

@@ -365,6 +365,7 @@ Public Class FrmMainTests
         Form.cmdExit.PerformClick()
         Application.DoEvents()
         Assert.True(Form.IsDisposed)
+        Assert.False(Form.trayIcon.Visible)
     End Sub
 
     <Fact>
