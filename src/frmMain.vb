@@ -151,7 +151,7 @@ Friend Class frmMain
     End Sub
 
     Private Sub readSubfolders(ByVal folder As String)
-        Dim dirname As String
+        Dim ending As String
         Dim subdir As String
         Dim fname As String
         Dim d() As String
@@ -165,10 +165,10 @@ Friend Class frmMain
             ' started above. Recursion must wait until this loop ends, because a call to Dir with
             ' a path would restart the listing.
             Do While fname <> ""
-                dirname = CStr(Strings.Right(fname, 4))
+                ending = CStr(Strings.Right(fname, 4))
                 ' Only the last four characters are tested, and the test is case-sensitive. "jpeg"
                 ' without the dot is what lets ".jpeg" names match.
-                If (dirname = ".jpg") OrElse (dirname = ".png") OrElse (dirname = "jpeg") OrElse (dirname = ".bmp") OrElse (dirname = ".gif") Then
+                If (ending = ".jpg") OrElse (ending = ".png") OrElse (ending = "jpeg") OrElse (ending = ".bmp") OrElse (ending = ".gif") Then
                     lstFile.Items.Add(folder & fname)
                 End If
                 fname = Dir()  ' Get next entry.
