@@ -79,7 +79,6 @@ Friend Class frmMain
         Dim fnam As String
         Dim picIndex As Integer
         Dim retVal As Integer
-        Dim msg As String
 
         Try
             If rand Then
@@ -136,8 +135,7 @@ Friend Class frmMain
             End If
 
         Catch
-            msg = "Error whilst setting desktop background."
-            MsgBox(msg, MsgBoxStyle.Exclamation, "Error!")
+            MsgBox("Error whilst setting desktop background.", MsgBoxStyle.Exclamation, "Error!")
             ' Turns the selection handler back on whichever step failed.
             clickvar = True
         End Try
@@ -189,8 +187,6 @@ Friend Class frmMain
         Catch
         End Try
 
-
-        Dim z As Integer = lstFolders.Items.Count
 
         Dim SubFolderName As String
 
