@@ -163,7 +163,7 @@ Friend Class frmMain
             ' started above. Recursion must wait until this loop ends, because a call to Dir with
             ' a path would restart the listing.
             Do While fname <> ""
-                ending = CStr(Strings.Right(fname, 4))
+                ending = Strings.Right(fname, 4)
                 ' Only the last four characters are tested, and the test is case-sensitive. "jpeg"
                 ' without the dot is what lets ".jpeg" names match.
                 If (ending = ".jpg") OrElse (ending = ".png") OrElse (ending = "jpeg") OrElse (ending = ".bmp") OrElse (ending = ".gif") Then
@@ -243,13 +243,13 @@ Friend Class frmMain
 
         txtPixDir.Text = GetSetting(My.Application.Info.Title, "Settings", "Pic Directory", My.Application.Info.DirectoryPath)
 
-        chkCont.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "Shuffle", CStr(0))), System.Windows.Forms.CheckState)
+        chkCont.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "Shuffle", "0")), System.Windows.Forms.CheckState)
         txtCont.Text = GetSetting(My.Application.Info.Title, "Settings", "ShuffleTime", "5")
         ' A change here raises CheckedChanged, which rebuilds the file list.
-        chkIncludeSubfolders.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "IncludeSubfolders", CStr(0))), System.Windows.Forms.CheckState)
+        chkIncludeSubfolders.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "IncludeSubfolders", "0")), System.Windows.Forms.CheckState)
 
 
-        displaymode = CInt(GetSetting(My.Application.Info.Title, "Settings", "DisplayMode", CStr(3)))
+        displaymode = CInt(GetSetting(My.Application.Info.Title, "Settings", "DisplayMode", "3"))
 
         ' Checking a button raises CheckedChanged, which rewrites the registry style values.
         optBackground(displaymode).Checked = True
@@ -349,13 +349,13 @@ Friend Class frmMain
         clickvar = True
 
         ' The default is the root of the drive the program runs from, for example "C:\".
-        txtPixDir.Text = CStr(GetSetting(My.Application.Info.Title, "Settings", "Pic Directory", Strings.Left(My.Application.Info.DirectoryPath, 3)))
+        txtPixDir.Text = GetSetting(My.Application.Info.Title, "Settings", "Pic Directory", Strings.Left(My.Application.Info.DirectoryPath, 3))
 
-        chkCont.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "Shuffle", CStr(0))), System.Windows.Forms.CheckState)
-        txtCont.Text = CStr(GetSetting(My.Application.Info.Title, "Settings", "ShuffleTime", "5"))
-        chkIncludeSubfolders.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "IncludeSubfolders", CStr(1))), System.Windows.Forms.CheckState)
+        chkCont.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "Shuffle", "0")), System.Windows.Forms.CheckState)
+        txtCont.Text = GetSetting(My.Application.Info.Title, "Settings", "ShuffleTime", "5")
+        chkIncludeSubfolders.CheckState = CType(CShort(GetSetting(My.Application.Info.Title, "Settings", "IncludeSubfolders", "1")), System.Windows.Forms.CheckState)
 
-        displaymode = CInt(Val(GetSetting(My.Application.Info.Title, "Settings", "DisplayMode", CStr(3))))
+        displaymode = CInt(Val(GetSetting(My.Application.Info.Title, "Settings", "DisplayMode", "3")))
 
         ' The array must be filled before any button is checked, because
         ' optBackground_CheckedChanged loops over it.
@@ -452,7 +452,7 @@ Friend Class frmMain
         vertscale = picTemp.Height
         horzscale = picTemp.Width
 
-        tempcolor = RGB(CInt(r), CInt(g), CInt(b))
+        tempcolor = RGB(r, g, b)
 
         picSwap.Image = New Bitmap(horzscale, vertscale)
 
